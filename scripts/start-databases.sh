@@ -1,0 +1,39 @@
+#!/usr/bin/env bash
+# Installs PostgreSQL and MariaDB from Debian's packages where missing, starts both on loopback, and
+# makes on each the database contextmanager, owned by the user contextmanager (password
+# contextmanager), loaded anew from src/Schema.PostgreSql.sql and src/Schema.MySql.sql.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+
+missing=()
+command -v pg_ctlcluster >/dev/null || missing+=(postgresql)
+[ -x /usr/sbin/mariadbd ] || missing+=(mariadb-server)
+if [ ${#missing[@]} -gt 0 ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${missing[@]}" >/dev/null
+fi
+
+# PostgreSQL: Debian's cluster listens on localhost only.
+version=$(ls /usr/lib/postgresql | sort -n | tail -n 1)
+pg_lsclusters -h | grep -q "^$version main " || pg_createcluster "$version" main >/dev/null
+pg_ctlcluster "$version" main status >/dev/null 2>&1 || pg_ctlcluster "$version" main start
+PGOPTIONS=--client-min-messages=warning runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 <<'SQL'
+DROP DATABASE IF EXISTS contextmanager WITH (FORCE);
+DROP ROLE IF EXISTS contextmanager;
+CREATE ROLE contextmanager LOGIN PASSWORD 'contextmanager';
+CREATE DATABASE contextmanager OWNER contextmanager;
+SQL
+PGPASSWORD=contextmanager psql -q -v ON_ERROR_STOP=1 -h localhost -U contextmanager -d contextmanager -f src/Schema.PostgreSql.sql
+
+# MariaDB: Debian's server binds to 127.0.0.1 only.
+if ! mariadb-admin ping --silent >/dev/null 2>&1; then
+  service mariadb start >/dev/null
+fi
+mariadb <<'SQL'
+DROP DATABASE IF EXISTS contextmanager;
+CREATE DATABASE contextmanager;
+CREATE OR REPLACE USER 'contextmanager'@'localhost' IDENTIFIED BY 'contextmanager';
+GRANT ALL ON contextmanager.* TO 'contextmanager'@'localhost';
+SQL
+mariadb -u contextmanager -pcontextmanager -h localhost contextmanager < src/Schema.MySql.sql
+echo "PostgreSQL and MariaDB are up with the database contextmanager."
