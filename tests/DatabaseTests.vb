@@ -22,9 +22,10 @@ Public Class DatabaseTests
         Dim application As New Application With {.Name = "Back office"}
         model.Add(application)
         model.SaveChanges()
-        Dim version As New ApplicationVersion With {.FK_Application = application.PK_Application, .Version = "2.1"}
+        Dim version As New ApplicationVersion With {.FK_Application = application.PK_Application, .Version = "2.1", .PublishDate = New Date(2024, 5, 1, 10, 30, 0)}
         model.Add(version)
         model.SaveChanges()
+        model.Add(New ApplicationVersionFile With {.FK_ApplicationVersion = version.PK_ApplicationVersion, .FileContent = {1, 2, 3}, .IsZipped = True})
         Dim company As New Company With {.Name = Guid.NewGuid().ToString(), .FK_ApplicationVersion = version.PK_ApplicationVersion}
         model.Add(company)
         model.SaveChanges()
@@ -38,6 +39,8 @@ Public Class DatabaseTests
         Assert.Equal("Back office", read.ApplicationVersion.Application.Name)
         Assert.Contains(read.ApplicationVersion, read.ApplicationVersion.Application.ApplicationVersions)
         Assert.Contains(read, read.ApplicationVersion.Companies)
+        Assert.Equal(New Date(2024, 5, 1, 10, 30, 0), read.ApplicationVersion.PublishDate)
+        Assert.Equal(New Byte() {1, 2, 3}, read.ApplicationVersion.ApplicationVersionFiles.Single().FileContent)
         Assert.Equal({"first", "second"}, read.DataServers.Select(Function(s) s.ConnectionInfo))
         Assert.Same(read, read.DataServers(0).Company)
         Assert.Equal("Customer", read.CompanyPIIData.Single().PIITable)
@@ -101,6 +104,17 @@ Public Class DatabaseTests
     <Fact>
     Public Sub GetObjectByKeyOfMissingRowGivesNothing()
         Assert.Null(NewModel().GetObjectByKey(Of Company)(New ObjectKey("Company", Long.MaxValue)))
+    End Sub
+
+    <Fact>
+    Public Sub OpeningPutsTheSharedBackendInForceOverTheContextsOwn()
+        Dim sharedBackend = CType(ContextManagerModel.GetBackendConfiguration(Nothing), BackendConfiguration)
+        Dim own As New BackendConfiguration With {.Backend = sharedBackend.Backend, .ProviderName = sharedBackend.ProviderName}
+        own.Runtime.ReturnNullForRowNotFound = False
+        NewModel().ConnectionStringContextManager = TestDatabase.Context.ConnectionString
+        Dim model As New ContextManagerModel(own)
+        Assert.Null(model.GetObjectByKey(Of Company)(New ObjectKey("Company", Long.MaxValue)))
+        Assert.Same(sharedBackend.BackendInfo, model.BackendInfo)
     End Sub
 
     <Fact>
