@@ -6,8 +6,9 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 
 missing=()
-command -v pg_ctlcluster >/dev/null || missing+=(postgresql)
-[ -x /usr/sbin/mariadbd ] || missing+=(mariadb-server)
+for package in postgresql mariadb-server; do
+  dpkg-query -W -f '${Status}' "$package" 2>/dev/null | grep -q "install ok installed" || missing+=("$package")
+done
 if [ ${#missing[@]} -gt 0 ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${missing[@]}" >/dev/null
