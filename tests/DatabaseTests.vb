@@ -109,7 +109,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub OpeningPutsTheSharedBackendInForceOverTheContextsOwn()
         Dim sharedBackend = CType(ContextManagerModel.GetBackendConfiguration(Nothing), BackendConfiguration)
-        Dim own As New BackendConfiguration With {.Backend = sharedBackend.Backend, .ProviderName = sharedBackend.ProviderName}
+        Dim own As New BackendConfiguration With {.Backend = "MsSql", .ProviderName = "System.Data.SqlClient"}
         own.Runtime.ReturnNullForRowNotFound = False
         NewModel().ConnectionStringContextManager = TestDatabase.Context.ConnectionString
         Dim model As New ContextManagerModel(own)

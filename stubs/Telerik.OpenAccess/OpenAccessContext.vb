@@ -19,7 +19,6 @@ Public Class OpenAccessContext
     Private ReadOnly _metadataSource As MetadataSource
     Private _backend As BackendConfiguration
     Private _model As MetadataContainer
-    Private _opening As DbConnection
     ' Nothing until the database is open.
     Private _mappings As Dictionary(Of Type, Mapping)
     Private ReadOnly _rows As New Dictionary(Of Type, List(Of Object))
@@ -42,14 +41,12 @@ Public Class OpenAccessContext
     End Sub
 
     ''' <summary>
-    ''' Called when the context opens its database, with its configuration and model. Puts the
-    ''' configuration and the current container it is handed in force, and fills BackendInfo.
+    ''' Called before the context opens its database, with its configuration and model. Puts the
+    ''' configuration and the current container it is handed in force for the connection and all later work.
     ''' </summary>
     Protected Overridable Sub OnDatabaseOpen(backendConfiguration As BackendConfiguration, currentMetadataContainer As MetadataContainer, aggregatedMetadataContainer As MetadataContainer)
         _backend = backendConfiguration
         _model = currentMetadataContainer
-        _backend.BackendInfo.Backend = _backend.Backend
-        _backend.BackendInfo.ServerVersion = _opening.ServerVersion
     End Sub
 
     Public Function GetScope() As IObjectScope
@@ -138,10 +135,10 @@ Public Class OpenAccessContext
     Private Sub EnsureOpen()
         If _mappings IsNot Nothing Then Return
         Dim model = _metadataSource.GetModel()
+        OnDatabaseOpen(_backend, model, model)
         Using connection = OpenConnection()
-            _opening = connection
-            OnDatabaseOpen(_backend, model, model)
-            _opening = Nothing
+            _backend.BackendInfo.Backend = _backend.Backend
+            _backend.BackendInfo.ServerVersion = connection.ServerVersion
             Dim mappings = _model.PersistentTypes.ToDictionary(Function(t) t.ClrType, Function(t) New Mapping With {.Name = t.Name, .Type = t.ClrType, .Table = t.Table})
             For Each mapping In mappings.Values
                 mapping.Map(mappings)
