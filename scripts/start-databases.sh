@@ -18,11 +18,10 @@ fi
 version=$(ls /usr/lib/postgresql | sort -n | tail -n 1)
 pg_lsclusters -h | grep -q "^$version main " || pg_createcluster "$version" main >/dev/null
 # Whether the server answers decides: a machine copied while it ran keeps pid files whose pid another
-# process may now hold.
+# process may now hold, so they go before the start.
 if ! pg_isready -q; then
-  pgrep -x postgres >/dev/null || rm -f "/var/lib/postgresql/$version/main/postmaster.pid" /var/run/postgresql/.s.PGSQL.*.lock
+  rm -f "/var/lib/postgresql/$version/main/postmaster.pid" /var/run/postgresql/.s.PGSQL.*.lock
   pg_ctlcluster "$version" main start
-  for _ in $(seq 30); do pg_isready -q && break; sleep 1; done
 fi
 PGOPTIONS=--client-min-messages=warning runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 <<'SQL'
 DROP DATABASE IF EXISTS contextmanager WITH (FORCE);
