@@ -270,30 +270,33 @@ Public Class ContextManagerModel
     End Property
 #End Region
     Private Shared _nMetadataContainer As MetadataContainer
+    Private Shared ReadOnly metadataLock As New Object()
 
     Public Shared ReadOnly Property nMetadataContainer() As MetadataContainer
         Get
 
-            ' Built lazily and kept for the process. An exception is swallowed and leaves the
-            ' field Nothing, so the next access tries again and a caller can receive Nothing.
-            If (_nMetadataContainer Is Nothing) Then
-                Try
-                    _nMetadataContainer = metadataSource.GetModel()
-                    Dim persistentTypes As List(Of MetaPersistentType) = _nMetadataContainer.PersistentTypes.ToList()
-                    ' Turns off optimistic concurrency for every persistent type. Concurrent
-                    ' updates to the same row then save without a conflict error, and the last
-                    ' write wins.
-                    persistentTypes.ForEach(Sub(x) x.OptimisticConcurrencyControlStrategy = OptimisticConcurrencyControlStrategy.None)
-                Catch ex As Exception
-
-                End Try
-            End If
+            ' Built lazily and kept for the process, once, under a lock, so no thread gets it
+            ' before concurrency is turned off. An exception from loading the model is passed
+            ' on and leaves the field Nothing, so the next access tries again.
+            SyncLock metadataLock
+                If (_nMetadataContainer Is Nothing) Then
+                    Try
+                        _nMetadataContainer = metadataSource.GetModel()
+                        Dim persistentTypes As List(Of MetaPersistentType) = _nMetadataContainer.PersistentTypes.ToList()
+                        ' Turns off optimistic concurrency for every persistent type. Concurrent
+                        ' updates to the same row then save without a conflict error, and the last
+                        ' write wins.
+                        persistentTypes.ForEach(Sub(x) x.OptimisticConcurrencyControlStrategy = OptimisticConcurrencyControlStrategy.None)
+                    Catch ex As Exception
+                        Throw
+                    End Try
+                End If
+            End SyncLock
             Return _nMetadataContainer
         End Get
     End Property
     Private Shared Function ReturnMetadataSource() As MetadataContainer
-        ' Set before the container is read, so it is True even when nMetadataContainer returns
-        ' Nothing.
+        ' Set before the container is read, so it is True even when nMetadataContainer throws.
         MetaDataReady = True
         Return nMetadataContainer
     End Function

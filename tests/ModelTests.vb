@@ -39,6 +39,45 @@ Public Class ModelTests
         Assert.All(FreshModel.Read().PersistentTypes, Sub(t) Assert.Equal(OptimisticConcurrencyControlStrategy.Changed, t.OptimisticConcurrencyControlStrategy))
     End Sub
 
+    <Fact>
+    Public Sub MetadataContainerPassesOnALoadFailureAndIsBuiltOnceAcrossThreads()
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim source = GetType(ContextManagerModel).GetField("metadataSource", flags)
+        Dim container = GetType(ContextManagerModel).GetField("_nMetadataContainer", flags)
+        Dim original = CType(source.GetValue(Nothing), MetadataSource), built = container.GetValue(Nothing)
+        Try
+            container.SetValue(Nothing, Nothing)
+            source.SetValue(Nothing, XmlMetadataSource.FromAssemblyResource("Missing.rlinq"))
+            Assert.Throws(Of InvalidOperationException)(Function() ContextManagerModel.nMetadataContainer)
+
+            Dim slow As New SlowSource With {.Inner = original}
+            source.SetValue(Nothing, slow)
+            Dim results(1) As MetadataContainer
+            Dim readers = {0, 1}.Select(Function(i) New Threading.Thread(Sub() results(i) = ContextManagerModel.nMetadataContainer)).ToList()
+            readers.ForEach(Sub(t) t.Start())
+            readers.ForEach(Sub(t) t.Join())
+            Assert.Equal(1, slow.Calls)
+            Assert.Same(results(0), results(1))
+            Assert.All(results(0).PersistentTypes, Sub(t) Assert.Equal(OptimisticConcurrencyControlStrategy.None, t.OptimisticConcurrencyControlStrategy))
+        Finally
+            source.SetValue(Nothing, original)
+            container.SetValue(Nothing, built)
+        End Try
+    End Sub
+
+    ''' <summary>The model's own source, slowed so that two threads ask for the container at once.</summary>
+    Private Class SlowSource
+        Inherits MetadataSource
+        Public Inner As MetadataSource
+        Public Calls As Integer
+
+        Public Overrides Function GetModel() As MetadataContainer
+            Threading.Interlocked.Increment(Calls)
+            Threading.Thread.Sleep(300)
+            Return Inner.GetModel()
+        End Function
+    End Class
+
     Private Class FreshModel
         Inherits ContextManagerModel
 
