@@ -15,12 +15,9 @@ Public Class ContextManagerModel
     Private Shared backend As BackendConfiguration
     Private Shared metadataSource As MetadataSource
 
-#Disable Warning BC42304 ' XML comment business has an invalid XML comment
     ''' <summary>
     '''  Constructor 
     ''' </summary>
-    ''' <param></param>
-#Enable Warning BC42304 ' XML comment business has an invalid XML comment
     Shared Sub New()
         backend = GetBackendConfiguration()
         metadataSource = XmlMetadataSource.FromAssemblyResource("ContextManagerModel.rlinq")
@@ -280,22 +277,18 @@ Public Class ContextManagerModel
             ' on and leaves the field Nothing, so the next access tries again.
             SyncLock metadataLock
                 If (_nMetadataContainer Is Nothing) Then
-                    Try
-                        _nMetadataContainer = metadataSource.GetModel()
-                        Dim persistentTypes As List(Of MetaPersistentType) = _nMetadataContainer.PersistentTypes.ToList()
-                        ' Turns off optimistic concurrency for every persistent type. Concurrent
-                        ' updates to the same row then save without a conflict error, and the last
-                        ' write wins.
-                        persistentTypes.ForEach(Sub(x) x.OptimisticConcurrencyControlStrategy = OptimisticConcurrencyControlStrategy.None)
-                    Catch ex As Exception
-                        Throw
-                    End Try
+                    _nMetadataContainer = metadataSource.GetModel()
+                    Dim persistentTypes As List(Of MetaPersistentType) = _nMetadataContainer.PersistentTypes.ToList()
+                    ' Turns off optimistic concurrency for every persistent type. Concurrent
+                    ' updates to the same row then save without a conflict error, and the last
+                    ' write wins.
+                    persistentTypes.ForEach(Sub(x) x.OptimisticConcurrencyControlStrategy = OptimisticConcurrencyControlStrategy.None)
                 End If
             End SyncLock
             Return _nMetadataContainer
         End Get
     End Property
-    Private Shared Function ReturnMetadataSource() As MetadataContainer
+    Private Shared Function ReturnMetadataContainer() As MetadataContainer
         ' Set before the container is read, so it is True even when nMetadataContainer throws.
         MetaDataReady = True
         Return nMetadataContainer
@@ -305,7 +298,7 @@ Public Class ContextManagerModel
         ' Ignores the backendConfiguration and currentMetadataContainer passed in. It opens
         ' with the shared backend and the container without concurrency control, so instances
         ' built with their own configuration or metadata source still get these at open time.
-        MyBase.OnDatabaseOpen(backend, ReturnMetadataSource(), aggregatedMetadataContainer)
+        MyBase.OnDatabaseOpen(backend, ReturnMetadataContainer(), aggregatedMetadataContainer)
     End Sub
     Protected nConnectionContext As ContextManagerConnectionContext
     ''' <summary>
@@ -315,11 +308,6 @@ Public Class ContextManagerModel
     Public Sub New(ConnectionContext As ContextManagerConnectionContext)
         MyBase.New(ConnectionContext.ConnectionString, ContextManagerModel.backend, ContextManagerModel.metadataSource)
         nConnectionContext = ConnectionContext
-        Try
-
-        Catch ex As Exception
-
-        End Try
     End Sub
     Private _objectScope As IObjectScope
     Public ReadOnly Property BackendInfo() As BackendConfiguration.BackendInformation
@@ -348,7 +336,7 @@ Public Class ContextManagerModel
         If (backend Is Nothing) Then
             backend = New BackendConfiguration()
         End If
-        If (connectionContext Is Nothing = False AndAlso IsBackendReady = False) Then
+        If (connectionContext IsNot Nothing AndAlso IsBackendReady = False) Then
             ' BackendTypeEnum.SQL and any unknown value fall to Case Else.
             Select Case connectionContext.ConnectionBackend
                 Case BackendTypeEnum.POSTGRESQL
