@@ -21,37 +21,37 @@ Public Class [Application]
     ''' </summary>
     Public Overridable Property PK_Application() As Long
         Get
-            Return Me.OpenAccessEnhancedGet_pK_Application(Me)
+            Return OpenAccessEnhancedGet_pK_Application(Me)
         End Get
         Set(ByVal Value As Long)
-            Me.OpenAccessEnhancedSet_pK_Application(Me, Value)
+            OpenAccessEnhancedSet_pK_Application(Me, Value)
         End Set
     End Property
 
     Public Overridable Property Name() As String
         Get
-            Return Me.OpenAccessEnhancedGet_name(Me)
+            Return OpenAccessEnhancedGet_name(Me)
         End Get
         Set(ByVal Value As String)
-            Me.OpenAccessEnhancedSet_name(Me, Value)
+            OpenAccessEnhancedSet_name(Me, Value)
         End Set
     End Property
 
     Public Overridable Property Description() As String
         Get
-            Return Me.OpenAccessEnhancedGet_description(Me)
+            Return OpenAccessEnhancedGet_description(Me)
         End Get
         Set(ByVal Value As String)
-            Me.OpenAccessEnhancedSet_description(Me, Value)
+            OpenAccessEnhancedSet_description(Me, Value)
         End Set
     End Property
 
     Public Overridable Property Active() As Boolean
         Get
-            Return Me.OpenAccessEnhancedGet_active(Me)
+            Return OpenAccessEnhancedGet_active(Me)
         End Get
         Set(ByVal Value As Boolean)
-            Me.OpenAccessEnhancedSet_active(Me, Value)
+            OpenAccessEnhancedSet_active(Me, Value)
         End Set
     End Property
 
@@ -61,7 +61,7 @@ Public Class [Application]
     ''' </summary>
     Public Overridable ReadOnly Property ApplicationVersions() As IList(Of ApplicationVersion)
         Get
-            Return Me.OpenAccessEnhancedGet_applicationVersions(Me)
+            Return OpenAccessEnhancedGet_applicationVersions(Me)
         End Get
     End Property
 
@@ -458,7 +458,7 @@ Public Class [Application]
         ' Fields are replaced in array order. An invalid number throws after the earlier fields
         ' have already been replaced. An empty array does nothing, and a Nothing array fails on
         ' Length.
-        For i = 0 To fieldNumbers.Length - 1 Step 1
+        For i = 0 To fieldNumbers.Length - 1
             Me.OpenAccessEnhancedReplaceField(fieldNumbers(i))
         Next i
     End Sub
@@ -472,7 +472,7 @@ Public Class [Application]
         Dim i As Integer
         ' Same order and failure behaviour as ReplaceFields: an invalid number stops the loop
         ' after the earlier fields have been provided.
-        For i = 0 To fieldNumbers.Length - 1 Step 1
+        For i = 0 To fieldNumbers.Length - 1
             Me.OpenAccessEnhancedProvideField(fieldNumbers(i))
         Next i
     End Sub
@@ -483,8 +483,7 @@ Public Class [Application]
     ''' <exclude />
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
     Private Shared Function OpenAccessEnhancedCreateInstance() As Telerik.OpenAccess.SPI.dataobjects.PersistenceCapable
-        Dim instance As New [Application]()
-        Return instance
+        Return New [Application]()
     End Function
 
     ''' <summary>
@@ -553,9 +552,9 @@ Public Class [Application]
     ''' <exclude />
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
     Public Shared Function OpenAccessEnhancedGetManagedFieldCount() As Integer
-        ' Five slots of this class plus any inherited ones. This must stay equal to the number of
-        ' entries in infoArray and to OpenAccessEnhancedSlotCount.
-        Return 5 + OpenAccessEnhancedInheritedFieldCount
+        ' The slots of this class plus any inherited ones. OpenAccessEnhancedSlotCount must stay
+        ' equal to the number of entries in infoArray.
+        Return OpenAccessEnhancedSlotCount + OpenAccessEnhancedInheritedFieldCount
     End Function
 
     ''' <summary>
